@@ -9,6 +9,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class pp_viewattachments_aspx
     Inherits Global.PP_ViewAttachments
+    Implements System.Web.SessionState.IRequiresSessionState
 
     '''<summary>
     '''ScriptManager1 control.
@@ -17,7 +18,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents ScriptManager1 As Global.System.Web.UI.ScriptManager
 
     '''<summary>
     '''cmbHospital control.
@@ -26,7 +26,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents cmbHospital As Global.System.Web.UI.WebControls.DropDownList
 
     '''<summary>
     '''divHospital control.
@@ -35,7 +34,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divHospital As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''hidbmslno control.
@@ -44,7 +42,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidbmslno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidbmno control.
@@ -53,7 +50,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidbmno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidbmddt control.
@@ -62,7 +58,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidbmddt As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidptname control.
@@ -71,7 +66,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidptname As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''rptPatients control.
@@ -80,7 +74,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rptPatients As Global.System.Web.UI.WebControls.Repeater
 
     '''<summary>
     '''btnbind control.
@@ -89,7 +82,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnbind As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''btnpreview control.
@@ -98,7 +90,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btnpreview As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''UpdatePanel1 control.
@@ -107,7 +98,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents UpdatePanel1 As Global.System.Web.UI.UpdatePanel
 
     '''<summary>
     '''form1 control.
@@ -116,7 +106,6 @@ Public Class pp_viewattachments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object

@@ -1,0 +1,30 @@
+-- The portal's tables, only what its pages read. Portal users, patients, links and attachments are data
+-- that a user or a test inserts; the one configuration row is this installation's hospital.
+CREATE TABLE hospital (ho_code varchar(10) PRIMARY KEY);
+CREATE TABLE multi_hospital (
+    mh_code varchar(10) PRIMARY KEY,
+    mh_name varchar(100) NOT NULL,
+    active char(1) NOT NULL DEFAULT 'Y');
+CREATE TABLE portal_settings (
+    psc_ho_code varchar(10) PRIMARY KEY REFERENCES multi_hospital,
+    psc_distributed char(1) NOT NULL DEFAULT 'N');
+CREATE TABLE portal_user (
+    pun_code serial PRIMARY KEY,
+    pun_ho_code varchar(10) NOT NULL REFERENCES multi_hospital,
+    pun_user_name varchar(50) NOT NULL,
+    pun_password varchar(50) NOT NULL,
+    pun_pt_no varchar(20),
+    pun_display_name varchar(100),
+    pun_balance numeric(12, 2) NOT NULL DEFAULT 0,
+    UNIQUE (pun_ho_code, pun_user_name));
+CREATE TABLE patient (
+    pt_no varchar(20) PRIMARY KEY,
+    pt_name varchar(100) NOT NULL);
+CREATE TABLE portal_patient_link (
+    ppn_pun_code integer NOT NULL REFERENCES portal_user ON DELETE CASCADE,
+    ppn_pt_no varchar(20) NOT NULL REFERENCES patient ON DELETE CASCADE,
+    ppn_active integer NOT NULL DEFAULT 1,
+    PRIMARY KEY (ppn_pun_code, ppn_pt_no));
+
+INSERT INTO multi_hospital (mh_code, mh_name) VALUES ('H1', 'Main Hospital');
+INSERT INTO hospital (ho_code) VALUES ('H1');
