@@ -6,11 +6,11 @@ CREATE TABLE multi_hospital (
     mh_name varchar(100) NOT NULL,
     active char(1) NOT NULL DEFAULT 'Y');
 CREATE TABLE portal_settings (
-    psc_ho_code varchar(10) PRIMARY KEY REFERENCES multi_hospital,
+    psc_ho_code varchar(10) PRIMARY KEY REFERENCES multi_hospital ON DELETE CASCADE,
     psc_distributed char(1) NOT NULL DEFAULT 'N');
 CREATE TABLE portal_user (
     pun_code serial PRIMARY KEY,
-    pun_ho_code varchar(10) NOT NULL REFERENCES multi_hospital,
+    pun_ho_code varchar(10) NOT NULL REFERENCES multi_hospital ON DELETE CASCADE,
     pun_user_name varchar(50) NOT NULL,
     pun_password varchar(50) NOT NULL,
     pun_pt_no varchar(20),
