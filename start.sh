@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Starts the portal at http://127.0.0.1:8080/PP/Login.aspx: installs what is missing, builds, starts
-# PostgreSQL (a new database "portal" gets db/schema.sql), fastcgi-mono-server4 on 127.0.0.1:9000 and nginx.
+# PostgreSQL (adding what is missing of db/schema.sql to the database "portal"), fastcgi-mono-server4 on 127.0.0.1:9000 and nginx.
 set -euo pipefail
 cd "$(dirname "$0")"
 mkdir -p .run
@@ -29,10 +29,8 @@ read -r version cluster _ < <(pg_lsclusters -h | head -n 1)
 pg_ctlcluster "$version" "$cluster" status >/dev/null || pg_ctlcluster "$version" "$cluster" start
 sql() { runuser -u postgres -- psql -tAc "$1"; }
 [ "$(sql "SELECT 1 FROM pg_roles WHERE rolname = 'portal'")" = 1 ] || sql "CREATE ROLE portal LOGIN PASSWORD 'portal'"
-if [ "$(sql "SELECT 1 FROM pg_database WHERE datname = 'portal'")" != 1 ]; then
-  sql "CREATE DATABASE portal OWNER portal"
-  PGPASSWORD=portal psql -q -h 127.0.0.1 -U portal -d portal -v ON_ERROR_STOP=1 -f db/schema.sql
-fi
+[ "$(sql "SELECT 1 FROM pg_database WHERE datname = 'portal'")" = 1 ] || sql "CREATE DATABASE portal OWNER portal"
+PGPASSWORD=portal psql -q -h 127.0.0.1 -U portal -d portal -v ON_ERROR_STOP=1 -c "SET client_min_messages = warning" -f db/schema.sql
 
 [ -f .run/mono.pid ] && kill "$(cat .run/mono.pid)" 2>/dev/null && sleep 1
 [ -f .run/nginx.pid ] && kill "$(cat .run/nginx.pid)" 2>/dev/null && sleep 1

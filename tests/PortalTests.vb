@@ -77,4 +77,24 @@ Public Class PortalTests
             RemoveHospital(code)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AttachmentsGoToLinkedPatientsOnly()
+        Dim userName = AddUser()
+        Dim linked = AddPatient(10, "Linked Patient")
+        Dim other = AddPatient(10, "Other Patient")
+        Link(userName, linked, 1)
+        For Each patientNo In {linked, other}
+            Sql("INSERT INTO patient_attachment VALUES (@p0, 1, 'BM1', DATE '2026-12-01', 'note.txt', @p1)",
+                patientNo, Text.Encoding.ASCII.GetBytes("note of " & patientNo))
+        Next
+        Dim client = SignedIn(userName)
+        Assert.Equal("[{""SlNo"":1,""No"":""BM1"",""Date"":""2026-12-01"",""FileName"":""note.txt""}]",
+                     client.GetStringAsync("Attachments.ashx?ptno=" & linked).Result)
+        Dim file = client.GetAsync("Attachments.ashx?ptno=" & linked & "&slno=1").Result
+        Assert.Equal("text/plain", file.Content.Headers.ContentType.MediaType)
+        Assert.Equal("note of " & linked, file.Content.ReadAsStringAsync().Result)
+        Assert.Equal(HttpStatusCode.NotFound, client.GetAsync("Attachments.ashx?ptno=" & other).Result.StatusCode)
+        Assert.Equal(HttpStatusCode.NotFound, client.GetAsync("Attachments.ashx?ptno=" & other & "&slno=1").Result.StatusCode)
+    End Sub
 End Class
