@@ -95,6 +95,8 @@ Partial Class PP_ViewAttachments
                     Session("Balance") = objDTO.Balance
                     LoadSettings()
                     FillRepeater()
+                Else
+                    Session("HoCode") = strHoCode
                 End If
             Else
                 FillRepeater()

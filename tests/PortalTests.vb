@@ -63,6 +63,29 @@ Public Class PortalTests
         End Try
     End Sub
 
+    ' A choice that fails to sign the user in leaves the session at the first hospital: a later choice of a
+    ' hospital without a distributed setting then only refreshes the list.
+    <Fact>
+    Public Sub FailedHospitalChoiceKeepsTheSessionHospital()
+        Dim userName = AddUser()
+        Dim patientNo = AddPatient(10, "Kept Patient")
+        Link(userName, patientNo, 1)
+        Dim failing = AddHospital("Y")
+        Dim plain = AddHospital("N")
+        Try
+            Sql("DELETE FROM portal_settings WHERE psc_ho_code = @p0", plain)
+            Dim client = SignedIn(userName)
+            Sql("UPDATE portal_user SET pun_password = 'changed' WHERE pun_user_name = @p0", userName)
+            ChooseHospital(client, GetPage(client), failing)
+            Sql("UPDATE portal_user SET pun_password = 'pw' WHERE pun_user_name = @p0", userName)
+            Assert.Equal({patientNo}, PatientNumbers(ChooseHospital(client, GetPage(client), plain)))
+            Assert.Equal(0L, Sql("SELECT count(*) FROM portal_user WHERE pun_ho_code = @p0", plain))
+        Finally
+            RemoveHospital(failing)
+            RemoveHospital(plain)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PlainHospitalOnlyRefreshesTheList()
         Dim userName = AddUser()
