@@ -313,7 +313,7 @@ Public Class pp_viewattachments_aspx
     Public Sub __DataBind__control13(sender As Object, e As EventArgs)
         Dim container As RepeaterItem
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        container = CType(CObj(literal.BindingContainer), RepeaterItem)
+        container = CType(literal.BindingContainer, RepeaterItem)
         literal.SetDataBoundString(0, Convert.ToString(container.ItemIndex + 1, CultureInfo.CurrentCulture))
         Dim dataItem As Object = container.DataItem
         literal.SetDataBoundString(1, Convert.ToString(dataItem("PT_NO"), CultureInfo.CurrentCulture))
@@ -332,7 +332,7 @@ Public Class pp_viewattachments_aspx
     Public Sub __DataBinding__control14(sender As Object, e As EventArgs)
         Dim container As RepeaterItem
         Dim hidden As HtmlInputHidden = CType(sender, HtmlInputHidden)
-        container = CType(CObj(hidden.BindingContainer), RepeaterItem)
+        container = CType(hidden.BindingContainer, RepeaterItem)
         Dim dataItem As Object = container.DataItem
         hidden.Value = Convert.ToString(dataItem("PT_NO"), CultureInfo.CurrentCulture)
     End Sub
@@ -350,7 +350,7 @@ Public Class pp_viewattachments_aspx
     Public Sub __DataBind__control15(sender As Object, e As EventArgs)
         Dim container As RepeaterItem
         Dim literal As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
-        container = CType(CObj(literal.BindingContainer), RepeaterItem)
+        container = CType(literal.BindingContainer, RepeaterItem)
         Dim dataItem As Object = container.DataItem
         literal.SetDataBoundString(0, Convert.ToString(dataItem("PatientName"), CultureInfo.CurrentCulture))
     End Sub
