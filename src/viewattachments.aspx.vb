@@ -59,7 +59,6 @@ Partial Class PP_ViewAttachments
         End If
     End Sub
     Public Sub FillRepeater()
-        Dim strPtNo = ""
         Try
             Dim dtViewAtt As New DataTable
             Dim objPortalbll As New PortalUserBLL()
@@ -87,7 +86,6 @@ Partial Class PP_ViewAttachments
                 Session("HoCode") = cmbHospital.SelectedValue
                 Dim objDTO = (New PortalUserBLL()).ValidateAndInsertUser(Session("Uname").ToString().Trim(), Session("Pwd").ToString().Trim())
                 If objDTO.PunCode <> 0 Then
-                    Session.Add("PortalUserCode", objDTO.PunCode)
                     Session.Add("PortalUserCode", objDTO.PunCode)
                     Session.Add("PortalUserName", objDTO.UserName)
                     Session.Add("PortalPatient", objDTO.PatientNo)
